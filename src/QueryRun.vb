@@ -1,0 +1,80 @@
+Public Class QueryRun
+
+    Public f1 As Form1 = New Form1
+    Private Sub btn_back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_back.Click
+        Me.Close()
+    End Sub
+
+    Private Sub QueryRun_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim query_id, req As String
+        Dim tbl_name As String = ""
+        DefineLabels()
+        btn_back.Focus()
+
+        Try
+            query_id = q_id
+            req = "select query_name,query_desc,query_text from " & database1 & ".dbo.soc_query where query_id='" & Replace(Trim(query_id), "'", "''") & "'"
+            selquery(req, database1)
+            If rd.HasRows Then
+                Do While rd.Read
+                    q_name.Text = rd.GetString(0)
+                    Q_desc.Text = rd.GetString(2)
+                Loop
+            End If
+            conn.Close()
+        Catch
+            conn.Close()
+            Me.Close()
+        End Try
+
+        Try
+            req = "select distinct field_tbl from  " & database1 & ".dbo.soc_query_fields where query_id='" & Replace(Trim(query_id), "'", "''") & "'"
+            selquery(req, database1)
+            If rd.HasRows Then
+                Do While rd.Read
+                    tbl_name = tbl_name & " " & Trim(rd.GetString(0))
+                Loop
+            End If
+            conn.Close()
+
+            ' this step to execute the query to retrive date
+            soc_query(Trim(Q_desc.Text), False, tbl_name)
+            Me.DataGridView1.DataSource = ds
+            Me.DataGridView1.DataMember = tbl_name
+            ds.Dispose()
+            socdb.Close()
+            rd.Close()
+            conn.Close()
+        Catch ex As Exception
+            socdb.Close()
+            rd.Close()
+            conn.Close()
+            MsgBox(ex.Message)
+            Me.Close()
+        End Try
+
+
+    End Sub
+
+
+    Sub DefineLabels()
+        Select Case lang
+            Case 1
+                Me.btn_back.Text = "precedant"
+                Me.Label1.Text = "Nom de la requette"
+                Me.Label2.Text = "Syntax de la requette"
+                Me.Button1.Text = "Sortir"
+            Case 3
+                Me.btn_back.Text = "ÇáÓÇÈÞ"
+                Me.Label1.Text = "ÇÓã ÇáÈÍË"
+                Me.Label1.SetBounds(70, 15, 450, 15)
+                Me.Label2.Text = "ÇáÈÍË"
+                Me.Label2.SetBounds(70, 15, 450, 45)
+                Me.Button1.Text = "خروج"
+        End Select
+    End Sub
+
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        End
+    End Sub
+End Class
