@@ -93,6 +93,7 @@ Public Class Form1
             Do While rd.Read
                 ' GetInt32 throws unless query_id is an int column.
                 lvitm = New ListViewItem(CStr(rd.GetInt32(0)))
+                lvitm.SubItems.Add(rd.GetString(1))
                 lvitm.SubItems.Add(CStr(rd.GetDateTime(2)))
                 ListView1.Items.AddRange(New ListViewItem() {lvitm})
             Loop

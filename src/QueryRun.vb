@@ -37,7 +37,8 @@ Public Class QueryRun
             End If
             conn.Close()
 
-            ' this step to execute the query to retrive date
+            ' this step to execute the query to retrive date, into a new ds so that each run shows its own rows once
+            ds = New DataSet
             soc_query(Trim(Q_desc.Text), False, tbl_name)
             Me.DataGridView1.DataSource = ds
             Me.DataGridView1.DataMember = tbl_name
