@@ -134,12 +134,13 @@ Public Class BuilderTests
         SaveQuery(2, "Second", "select customers.id from customers", "u1")
         Dim f = MainWindow(), shown As New List(Of String)
         For i = 0 To 1
+            Dim name = "Changed" & i
             f.ListView1.Items(i).Selected = True
             Press(f, "btn_modify_Click", Sub(b)
                                              b.lst_tables.SelectedItem = "customers"
                                              shown.Add(b.q_name.Text & " " & b.chk_fields.GetItemChecked(0))
                                              b.chk_fields.SetItemChecked(1, True)
-                                             b.q_name.Text = "Changed" & i
+                                             b.q_name.Text = name
                                              b.btn_save.PerformClick()
                                          End Sub)
         Next
