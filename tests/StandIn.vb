@@ -107,10 +107,9 @@ Module Helpers
     ''' </summary>
     Sub Press(ByVal frm As Form, ByVal handler As String, Optional ByVal act As Action(Of build) = Nothing)
         failure = Nothing
-        Dim t = Later(Sub() act(Application.OpenForms.OfType(Of build)().First()))
-        If act Is Nothing Then t.Stop()
+        Dim t = If(act Is Nothing, Nothing, Later(Sub() act(Application.OpenForms.OfType(Of build)().First())))
         frm.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {Nothing, EventArgs.Empty})
-        t.Stop()
+        t?.Stop()
         If failure IsNot Nothing Then Throw failure
     End Sub
 
