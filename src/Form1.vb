@@ -23,7 +23,8 @@ Public Class Form1
         Try
             fillquerys()
         Catch ex As Exception
-
+            conn.Close()
+            MsgBox(ex.Message)
         End Try
         If q_id > 0 Then
             cmd = "select * from " & database1 & ".dbo.soc_query where query_user=@query_user and query_id=" & q_id.ToString
@@ -152,7 +153,7 @@ Public Class Form1
             ' its field rows.
             command.CommandText = "delete from  " & database1 & ".dbo.soc_query where query_id=@query_id delete from  " & database1 & ".dbo.soc_query_fields where query_id=@query_id "
             command.Parameters.Clear()
-            ' With nothing selected, SelectedItems(0) throws, the empty Catch absorbs it, and
+            ' With nothing selected, SelectedItems(0) throws, the Catch absorbs it, and
             ' nothing is deleted.
             command.Parameters.AddWithValue("@query_id", ListView1.SelectedItems(0).SubItems(0).Text)
             conn.Open()
@@ -160,7 +161,7 @@ Public Class Form1
             conn.Close()
             fillquerys()
         Catch ex As Exception
-
+            conn.Close()
         End Try
     End Sub
 

@@ -100,8 +100,11 @@ Module Module1
         command.CommandText = query
         command.Connection = conn
         conn.Open()
-        command.ExecuteNonQuery()
-        conn.Close()
+        Try
+            command.ExecuteNonQuery()
+        Finally
+            conn.Close()
+        End Try
     End Sub
     ''' <summary>
     ''' Interaction.Command returns the text after the program name, so the path cannot contain ";".

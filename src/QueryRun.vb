@@ -22,9 +22,11 @@ Public Class QueryRun
                 Loop
             End If
             conn.Close()
-        Catch
+        Catch ex As Exception
             conn.Close()
+            MsgBox(ex.Message)
             Me.Close()
+            Exit Sub
         End Try
 
         Try
@@ -70,7 +72,7 @@ Public Class QueryRun
                 Me.Label1.Text = "ÇÓã ÇáÈÍË"
                 Me.Label1.SetBounds(70, 15, 450, 15)
                 Me.Label2.Text = "ÇáÈÍË"
-                Me.Label2.SetBounds(70, 15, 450, 45)
+                Me.Label2.SetBounds(70, 42, 450, 45)
                 Me.Button1.Text = "خروج"
         End Select
     End Sub

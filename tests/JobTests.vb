@@ -141,6 +141,7 @@ Public Class BuilderTests
                                              shown.Add(b.q_name.Text & " " & b.chk_fields.GetItemChecked(0))
                                              b.chk_fields.SetItemChecked(1, True)
                                              b.q_name.Text = name
+                                             Assert.Throws(Of SqlException)(Sub() nonquery("insert into " & database1 & ".dbo.soc_query (query_id) values (9)"))
                                              b.btn_save.PerformClick()
                                          End Sub)
         Next
