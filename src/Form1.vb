@@ -116,7 +116,7 @@ Public Class Form1
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_run.Click
+    Private Sub btn_run_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_run.Click
         Dim frm2 As New QueryRun
         frm2.f1 = Me
         frm2.ShowDialog()
