@@ -23,7 +23,7 @@ Partial Class QueryRun
         Me.Label1 = New System.Windows.Forms.Label
         Me.Label2 = New System.Windows.Forms.Label
         Me.q_name = New System.Windows.Forms.TextBox
-        Me.Q_desc = New System.Windows.Forms.TextBox
+        Me.q_text = New System.Windows.Forms.TextBox
         Me.DataGridView1 = New System.Windows.Forms.DataGridView
         Me.btn_back = New System.Windows.Forms.Button
         Me.Panel1 = New System.Windows.Forms.Panel
@@ -62,17 +62,17 @@ Partial Class QueryRun
         Me.q_name.Size = New System.Drawing.Size(412, 20)
         Me.q_name.TabIndex = 2
         '
-        'Q_desc
+        'q_text
         '
-        Me.Q_desc.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Q_desc.ForeColor = System.Drawing.Color.Navy
-        Me.Q_desc.Location = New System.Drawing.Point(136, 42)
-        Me.Q_desc.Multiline = True
-        Me.Q_desc.Name = "Q_desc"
-        Me.Q_desc.ReadOnly = True
-        Me.Q_desc.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
-        Me.Q_desc.Size = New System.Drawing.Size(412, 84)
-        Me.Q_desc.TabIndex = 3
+        Me.q_text.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.q_text.ForeColor = System.Drawing.Color.Navy
+        Me.q_text.Location = New System.Drawing.Point(136, 42)
+        Me.q_text.Multiline = True
+        Me.q_text.Name = "q_text"
+        Me.q_text.ReadOnly = True
+        Me.q_text.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
+        Me.q_text.Size = New System.Drawing.Size(412, 84)
+        Me.q_text.TabIndex = 3
         '
         'DataGridView1
         '
@@ -103,7 +103,7 @@ Partial Class QueryRun
         '
         Me.Panel1.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.Panel1.Controls.Add(Me.q_name)
-        Me.Panel1.Controls.Add(Me.Q_desc)
+        Me.Panel1.Controls.Add(Me.q_text)
         Me.Panel1.Controls.Add(Me.DataGridView1)
         Me.Panel1.Controls.Add(Me.Label1)
         Me.Panel1.Controls.Add(Me.Label2)
@@ -151,7 +151,7 @@ Partial Class QueryRun
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents q_name As System.Windows.Forms.TextBox
-    Friend WithEvents Q_desc As System.Windows.Forms.TextBox
+    Friend WithEvents q_text As System.Windows.Forms.TextBox
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents btn_back As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel

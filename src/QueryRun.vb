@@ -18,7 +18,7 @@ Public Class QueryRun
             If rd.HasRows Then
                 Do While rd.Read
                     q_name.Text = rd.GetString(0)
-                    Q_desc.Text = rd.GetString(2)
+                    q_text.Text = rd.GetString(2)
                 Loop
             End If
             conn.Close()
@@ -41,7 +41,7 @@ Public Class QueryRun
 
             ' this step to execute the query to retrive date, into a new ds so that each run shows its own rows once
             ds = New DataSet
-            soc_query(Trim(Q_desc.Text), False, tbl_name)
+            soc_query(Trim(q_text.Text), False, tbl_name)
             Me.DataGridView1.DataSource = ds
             Me.DataGridView1.DataMember = tbl_name
             ds.Dispose()
