@@ -27,7 +27,7 @@ Partial Class QueryRun
         Me.DataGridView1 = New System.Windows.Forms.DataGridView
         Me.btn_back = New System.Windows.Forms.Button
         Me.Panel1 = New System.Windows.Forms.Panel
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btn_exit = New System.Windows.Forms.Button
         CType(Me.DataGridView1, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
@@ -112,17 +112,17 @@ Partial Class QueryRun
         Me.Panel1.Size = New System.Drawing.Size(575, 325)
         Me.Panel1.TabIndex = 5
         '
-        'Button1
+        'btn_exit
         '
-        Me.Button1.BackColor = System.Drawing.SystemColors.Control
-        Me.Button1.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.ForeColor = System.Drawing.Color.Navy
-        Me.Button1.Location = New System.Drawing.Point(600, 324)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(80, 32)
-        Me.Button1.TabIndex = 6
-        Me.Button1.Text = "Exit"
-        Me.Button1.UseVisualStyleBackColor = False
+        Me.btn_exit.BackColor = System.Drawing.SystemColors.Control
+        Me.btn_exit.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.btn_exit.ForeColor = System.Drawing.Color.Navy
+        Me.btn_exit.Location = New System.Drawing.Point(600, 324)
+        Me.btn_exit.Name = "btn_exit"
+        Me.btn_exit.Size = New System.Drawing.Size(80, 32)
+        Me.btn_exit.TabIndex = 6
+        Me.btn_exit.Text = "Exit"
+        Me.btn_exit.UseVisualStyleBackColor = False
         '
         'QueryRun
         '
@@ -130,7 +130,7 @@ Partial Class QueryRun
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(175, Byte), Integer), CType(CType(180, Byte), Integer), CType(CType(210, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(694, 388)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btn_exit)
         Me.Controls.Add(Me.Panel1)
         Me.Controls.Add(Me.btn_back)
         Me.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -155,5 +155,5 @@ Partial Class QueryRun
     Friend WithEvents DataGridView1 As System.Windows.Forms.DataGridView
     Friend WithEvents btn_back As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btn_exit As System.Windows.Forms.Button
 End Class

@@ -66,18 +66,18 @@ Public Class QueryRun
                 Me.btn_back.Text = "precedant"
                 Me.Label1.Text = "Nom de la requette"
                 Me.Label2.Text = "Syntax de la requette"
-                Me.Button1.Text = "Sortir"
+                Me.btn_exit.Text = "Sortir"
             Case 3
                 Me.btn_back.Text = "ÇáÓÇÈÞ"
                 Me.Label1.Text = "ÇÓã ÇáÈÍË"
                 Me.Label1.SetBounds(70, 15, 450, 15)
                 Me.Label2.Text = "ÇáÈÍË"
                 Me.Label2.SetBounds(70, 42, 450, 45)
-                Me.Button1.Text = "خروج"
+                Me.btn_exit.Text = "خروج"
         End Select
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btn_exit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_exit.Click
         End
     End Sub
 End Class

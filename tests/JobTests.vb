@@ -104,7 +104,7 @@ Public Class MainWindowTests
         f.DefineLabels()
         r.DefineLabels()
         b.DefineLabels()
-        Assert.Equal({"Construire", "Sortir", "Enregistrer"}, {f.btn_build.Text, r.Button1.Text, b.btn_save.Text})
+        Assert.Equal({"Construire", "Sortir", "Enregistrer"}, {f.btn_build.Text, r.btn_exit.Text, b.btn_save.Text})
     End Sub
 End Class
 
