@@ -39,7 +39,7 @@ Public Class QueryRun
             End If
             conn.Close()
 
-            ' this step to execute the query to retrive date, into a new ds so that each run shows its own rows once
+            ' Run the query to retrieve its data, into a new ds so that each run shows its own rows once
             ds = New DataSet
             soc_query(Trim(q_text.Text), False, tbl_name)
             Me.DataGridView1.DataSource = ds
