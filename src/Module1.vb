@@ -110,8 +110,7 @@ Module Module1
     ''' Interaction.Command returns the text after the program name, so the path cannot contain ";".
     ''' </summary>
     Function GetCommandLineArgs() As String()
-        Dim cmd As String = ""
-        cmd = Interaction.Command()
+        Dim cmd As String = Interaction.Command()
         Dim args() As String = cmd.Split(";"c)
         Return args
     End Function
